@@ -1,0 +1,17 @@
+Imports System.Windows.Forms
+Imports System.Drawing
+Public Class myPictureBox
+    Inherits PictureBox
+    Private x As Boolean = False
+
+    Protected Overrides Sub OnPaint(ByVal pe As System.Windows.Forms.PaintEventArgs)
+        ' Any BackColor other than exactly LightGray gets the dotted green border, and the border
+        ' follows the clip rectangle.
+        If Me.BackColor = Color.LightGray Then
+            ControlPaint.DrawBorder(pe.Graphics, pe.ClipRectangle, Color.Gray, ButtonBorderStyle.Solid)
+        Else
+            ControlPaint.DrawBorder(pe.Graphics, pe.ClipRectangle, Color.Green, ButtonBorderStyle.Dotted)
+        End If
+        MyBase.OnPaint(pe)
+    End Sub
+End Class
