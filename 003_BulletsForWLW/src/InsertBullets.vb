@@ -288,6 +288,7 @@ Public Class InsertBullets
 
         For Each myPic As myPictureBox In tpCustom.Controls
             myPic.Selected = False
+            myPic.BackColor = Color.White
         Next
 
         pic.Selected = True

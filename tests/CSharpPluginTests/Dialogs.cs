@@ -1,14 +1,19 @@
 using System;
 using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
+
+[assembly: Xunit.CollectionBehavior(DisableTestParallelization = true)]
 
 namespace CSharpPluginTests
 {
-    /// <summary>Answers the next modal form of a type, from a timer on the test's own thread.</summary>
+    /// <summary>Answers modal forms from a timer on the test's own thread.</summary>
     public static class Dialogs
     {
-        public static void Answer<T>(Action<T> answer) where T : Form
+        /// <summary>Runs show, answering the first modal T it opens; a failed answer cancels T and is rethrown.</summary>
+        public static void Answer<T>(Action<T> answer, Action show) where T : Form
         {
+            Exception failure = null;
             var timer = new Timer { Interval = 100 };
             timer.Tick += (s, e) =>
             {
@@ -16,10 +21,29 @@ namespace CSharpPluginTests
                 if (form != null)
                 {
                     timer.Dispose();
-                    answer(form);
+                    try
+                    {
+                        answer(form);
+                    }
+                    catch (Exception ex)
+                    {
+                        failure = ex;
+                        form.DialogResult = DialogResult.Cancel;
+                    }
                 }
             };
             timer.Start();
+            show();
+            timer.Dispose();
+            if (failure != null)
+            {
+                throw new Exception("Answering " + typeof(T).Name + " failed", failure);
+            }
+        }
+
+        public static void ClickOn(Control target)
+        {
+            typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(target, new object[] { EventArgs.Empty });
         }
     }
 }

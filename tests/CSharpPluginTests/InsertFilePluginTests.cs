@@ -23,9 +23,7 @@ namespace CSharpPluginTests
                 form.textLinkPrefix.Text = "PREFIX";
                 form.checkNewWindow.Checked = newWindow;
                 form.buttonOK.PerformClick();
-            });
-
-            host.InsertContent(new InsertFilePlugin.InsertFilePlugin());
+            }, () => host.InsertContent(new InsertFilePlugin.InsertFilePlugin()));
             string html = host.Publish();
 
             var match = System.Text.RegularExpressions.Regex.Match(html, "^<p>post</p><p><div>PREFIX<a href=\"(file:[^\"]+)\" target=\"" + target + "\">CAPTION</a></div></p>\r?\n?$");

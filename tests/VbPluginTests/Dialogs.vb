@@ -1,20 +1,32 @@
 Imports System.Reflection
 
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Answers the next modal form of a type from a timer on the test's own thread, and clicks
 ''' controls the way a user does.
 ''' </summary>
 Public Module Dialogs
-    Public Sub Answer(Of T As Form)(ByVal act As Action(Of T))
+    ''' <summary>Runs show, answering the first modal T it opens; a failed answer cancels T and is rethrown.</summary>
+    Public Sub Answer(Of T As Form)(ByVal act As Action(Of T), ByVal show As Action)
+        Dim failure As Exception = Nothing
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub(s, e)
                                    Dim form As T = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible)
                                    If form IsNot Nothing Then
                                        timer.Dispose()
-                                       act(form)
+                                       Try
+                                           act(form)
+                                       Catch ex As Exception
+                                           failure = ex
+                                           form.DialogResult = DialogResult.Cancel
+                                       End Try
                                    End If
                                End Sub
         timer.Start()
+        show()
+        timer.Dispose()
+        If failure IsNot Nothing Then Throw New Exception("Answering " & GetType(T).Name & " failed", failure)
     End Sub
 
     Public Sub ClickOn(ByVal target As Control)

@@ -23,19 +23,16 @@ Public Class SmileyTests
                                      ClickOn(Pictures(form.tpMSN)(2))
                                      ClickOn(Pictures(form.tpYahoo)(2))
                                      form.btnInsert.PerformClick()
-                                 End Sub)
-        host.InsertContent(plugin)
+                                 End Sub, Sub() host.InsertContent(plugin))
         Assert.Equal("<p>post</p><image src='http://smileys.example/msn/smile.gif' alt='Smile'/>" &
                      "<image src='http://smileys.example/msn/sad.gif' alt='Sad'/>" &
                      "<image src='http://smileys.example/yahoo/cool.gif' alt='Cool'/>", host.PostHtml)
 
-        Answer(Of InsertSmiley)(Sub(form) form.btnInsert.PerformClick())
-        host.InsertContent(plugin)
+        Answer(Of InsertSmiley)(Sub(form) form.btnInsert.PerformClick(), Sub() host.InsertContent(plugin))
         Answer(Of InsertSmiley)(Sub(form)
                                      ClickOn(Pictures(form.tpMSN)(1))
                                      form.btnCancel.PerformClick()
-                                 End Sub)
-        host.InsertContent(plugin)
+                                 End Sub, Sub() host.InsertContent(plugin))
         Assert.EndsWith("cool.gif' alt='Cool'/>", host.PostHtml)
     End Sub
 
@@ -45,19 +42,16 @@ Public Class SmileyTests
         Dim before As Integer = -1
         Answer(Of InsertSmiley)(Sub(form)
                                      before = form.tpCustom.Controls.Count
-                                     Answer(Of AddCustomPictureSmiley)(Sub(add) add.btnAdd.PerformClick())
-                                     form.btnCustomSmileys.PerformClick()
+                                     Answer(Of AddCustomPictureSmiley)(Sub(add) add.btnAdd.PerformClick(), Sub() form.btnCustomSmileys.PerformClick())
                                      Answer(Of AddCustomPictureSmiley)(Sub(add)
                                                                            add.txtLocation.Text = "http://mine.example/me.png"
                                                                            add.txtTooltip.Text = "Me"
                                                                            add.btnAdd.PerformClick()
-                                                                       End Sub)
-                                     form.btnCustomSmileys.PerformClick()
+                                                                       End Sub, Sub() form.btnCustomSmileys.PerformClick())
                                      Assert.Equal(before + 1, form.tpCustom.Controls.Count)
                                      ClickOn(Pictures(form.tpCustom).Last())
                                      form.btnInsert.PerformClick()
-                                 End Sub)
-        host.InsertContent(New Smiley)
+                                 End Sub, Sub() host.InsertContent(New Smiley))
         Assert.Equal("<image src='http://mine.example/me.png' alt='Me'/>", host.PostHtml)
     End Sub
 

@@ -1,0 +1,13 @@
+Partial Class myPictureBox
+    ''' <summary>
+    ''' Whether this bullet is the one to insert; InsertBullets keeps it exclusive across both tabs.
+    ''' </summary>
+    Public Property Selected() As Boolean
+        Get
+            Return x
+        End Get
+        Set(ByVal value As Boolean)
+            x = value
+        End Set
+    End Property
+End Class
