@@ -91,9 +91,8 @@ namespace WLWSourceCodePlugin
 					{
 					}
 
-					// The range is 1-based and inclusive. If neither box parses, both stay -1 and
-					// no line matches. If only the start fails to parse, it stays -1, so lines 1
-					// through End are highlighted.
+					// The range is 1-based and inclusive. If either box fails to parse, the end
+					// stays -1 (a bad start skips parsing the end), so no line matches.
 					if (i + 1 >= selStart && i + 1 <= selEnd)
 					{
 						// Font size is the combo index plus 8, so index 4 gives 12px, matching the
