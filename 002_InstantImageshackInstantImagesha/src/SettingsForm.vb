@@ -311,7 +311,7 @@ Public Class SettingsForm
             doc.Load(ResponseLocation)
 
             '-- Attributes of img link tag --'
-            ContentString = String.Format("<img src={0}{1}{0}", Chr(34), doc.GetElementsByTagName("image_link").Item(0).InnerText)
+            ContentString = String.Format("<img src={0}{1}{0} />", Chr(34), doc.GetElementsByTagName("image_link").Item(0).InnerText)
 
             Me.DialogResult = DialogResult.OK
         Catch ex As Exception

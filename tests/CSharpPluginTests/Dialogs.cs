@@ -10,14 +10,14 @@ namespace CSharpPluginTests
     /// <summary>Answers modal forms from a timer on the test's own thread.</summary>
     public static class Dialogs
     {
-        /// <summary>Runs show, answering the first modal T it opens; a failed answer cancels T and is rethrown.</summary>
+        /// <summary>Runs show, answering the first modal T it opens once T is the newest form shown; a failed answer cancels T and is rethrown.</summary>
         public static void Answer<T>(Action<T> answer, Action show) where T : Form
         {
             Exception failure = null;
             var timer = new Timer { Interval = 100 };
             timer.Tick += (s, e) =>
             {
-                var form = Application.OpenForms.OfType<T>().LastOrDefault(f => f.Visible);
+                var form = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Visible) as T;
                 if (form != null)
                 {
                     timer.Dispose();

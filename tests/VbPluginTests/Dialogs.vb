@@ -7,13 +7,13 @@ Imports System.Reflection
 ''' controls the way a user does.
 ''' </summary>
 Public Module Dialogs
-    ''' <summary>Runs show, answering the first modal T it opens; a failed answer cancels T and is rethrown.</summary>
-    Public Sub Answer(Of T As Form)(ByVal act As Action(Of T), ByVal show As Action)
+    ''' <summary>Runs show, answering the first modal T it opens once T is the newest form shown (with that caption, if given); a failed answer cancels T and is rethrown.</summary>
+    Public Sub Answer(Of T As Form)(ByVal act As Action(Of T), ByVal show As Action, Optional ByVal caption As String = Nothing)
         Dim failure As Exception = Nothing
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub(s, e)
-                                   Dim form As T = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible)
-                                   If form IsNot Nothing Then
+                                   Dim form As T = TryCast(Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible), T)
+                                   If form IsNot Nothing AndAlso (caption Is Nothing OrElse form.Text = caption) Then
                                        timer.Dispose()
                                        Try
                                            act(form)
