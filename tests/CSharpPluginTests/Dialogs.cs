@@ -10,15 +10,15 @@ namespace CSharpPluginTests
     /// <summary>Answers modal forms from a timer on the test's own thread.</summary>
     public static class Dialogs
     {
-        /// <summary>Runs show, answering the first modal T it opens once T is the newest form shown; a failed answer cancels T and is rethrown.</summary>
-        public static void Answer<T>(Action<T> answer, Action show) where T : Form
+        /// <summary>Runs show, answering the first modal T it opens once T is the newest form shown (with that caption, if given); a failed answer cancels T and is rethrown.</summary>
+        public static void Answer<T>(Action<T> answer, Action show, string caption = null) where T : Form
         {
             Exception failure = null;
             var timer = new Timer { Interval = 100 };
             timer.Tick += (s, e) =>
             {
                 var form = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Visible) as T;
-                if (form != null)
+                if (form != null && (caption == null || form.Text == caption))
                 {
                     timer.Dispose();
                     try

@@ -40,6 +40,8 @@ Public Class ImageUploadTests
         Try
             service.StandardOutput.ReadLine()
             Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Port)
+            ' Mono reads http_proxy when the default proxy is first made; make it again from the variable.
+            Net.WebRequest.DefaultWebProxy = Net.WebRequest.GetSystemWebProxy()
             Dim host As New PostEditorForm("")
             Dim file As String = Picture(800, 600, "upload.jpg")
             Answer(Of SettingsForm)(Sub(form)
