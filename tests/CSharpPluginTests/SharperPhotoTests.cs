@@ -82,6 +82,8 @@ namespace CSharpPluginTests
             {
                 titles.AddRange(Thumbnails(form).Select(t => t.Title));
                 total = Get<Label>(form, "labelTotalSize").Text;
+                Get<TabControl>(form, "tabMainPictureControl").SelectedIndex = 1;
+                Assert.Equal(new Size(800, 600), Get<PictureBox>(form, "pictureBoxSoucePicture").Image.Size);
                 form.CloseEditor();
             }, out jpg, out png);
 
