@@ -7,7 +7,7 @@ using System.Windows.Forms;
 
 namespace CSharpPluginTests
 {
-    /// <summary>Answers modal forms from a timer on the test's own thread.</summary>
+    /// <summary>Answers modal forms from a timer on the test's own thread, and reads their controls.</summary>
     public static class Dialogs
     {
         /// <summary>Runs show, answering the first modal T it opens once T is the newest form shown (with that caption, if given); a failed answer cancels T and is rethrown.</summary>
@@ -41,9 +41,10 @@ namespace CSharpPluginTests
             }
         }
 
-        public static void ClickOn(Control target)
+        /// <summary>A private field of a form or control, such as a designer's control.</summary>
+        public static T Field<T>(object owner, string name)
         {
-            typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(target, new object[] { EventArgs.Empty });
+            return (T)owner.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(owner);
         }
     }
 }

@@ -4,7 +4,6 @@ using System.Drawing;
 using System.Drawing.Imaging;
 using System.IO;
 using System.Linq;
-using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using BrireTia.SharperPhoto;
@@ -40,14 +39,9 @@ namespace CSharpPluginTests
             return file;
         }
 
-        private static T Get<T>(object owner, string name)
-        {
-            return (T)owner.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(owner);
-        }
-
         private static List<SmallImageContainer> Thumbnails(ImageEditorForm form)
         {
-            return Get<Panel>(form, "panelImageList").Controls.Cast<SmallImageContainer>().Reverse().ToList();
+            return Dialogs.Field<Panel>(form, "panelImageList").Controls.Cast<SmallImageContainer>().Reverse().ToList();
         }
 
         private static Plugin Editor(HostProperties options)
@@ -81,9 +75,9 @@ namespace CSharpPluginTests
             EditPost(new HostProperties(), form =>
             {
                 titles.AddRange(Thumbnails(form).Select(t => t.Title));
-                total = Get<Label>(form, "labelTotalSize").Text;
-                Get<TabControl>(form, "tabMainPictureControl").SelectedIndex = 1;
-                Assert.Equal(new Size(800, 600), Get<PictureBox>(form, "pictureBoxSoucePicture").Image.Size);
+                total = Dialogs.Field<Label>(form, "labelTotalSize").Text;
+                Dialogs.Field<TabControl>(form, "tabMainPictureControl").SelectedIndex = 1;
+                Assert.Equal(new Size(800, 600), Dialogs.Field<PictureBox>(form, "pictureBoxSoucePicture").Image.Size);
                 form.CloseEditor();
             }, out jpg, out png);
 
@@ -100,9 +94,9 @@ namespace CSharpPluginTests
             EditPost(new HostProperties(), form =>
             {
                 before = new FileInfo(form.SelectedImageFullPath).Length;
-                Get<NumericUpDown>(Get<PictureQualityEditor>(form, "editingControl"), "numericUpDown1").Value = 30;
+                Dialogs.Field<NumericUpDown>(Dialogs.Field<PictureQualityEditor>(form, "editingControl"), "numericUpDown1").Value = 30;
                 status = form.EditorStatusText;
-                Get<ToolStripButton>(form, "toolStripButtonSaveAndClose").PerformClick();
+                Dialogs.Field<ToolStripButton>(form, "toolStripButtonSaveAndClose").PerformClick();
             }, out jpg, out png);
 
             long after = new FileInfo(jpg).Length;
@@ -124,7 +118,7 @@ namespace CSharpPluginTests
             string jpg, png;
             EditPost(options, form =>
             {
-                Get<ToolStripButton>(form, "toolStripButtonEdit").PerformClick();
+                Dialogs.Field<ToolStripButton>(form, "toolStripButtonEdit").PerformClick();
                 form.CloseEditor();
             }, out jpg, out png);
 

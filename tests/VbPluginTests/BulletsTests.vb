@@ -10,16 +10,12 @@ Public Class BulletsTests
         File.Delete(Path.Combine(Application.UserAppDataPath, "BulletInfoNew.txt"))
     End Sub
 
-    Private Shared Function Pictures(ByVal page As TabPage) As List(Of myPictureBox)
-        Return page.Controls.Cast(Of myPictureBox)().ToList()
-    End Function
-
     <Fact>
     Public Sub SelectedBulletIsInsertedWithCountSpacesAndBlockquote()
         Dim host As New PostEditorForm("")
         Answer(Of InsertBullets)(Sub(form)
-                                      ClickOn(Pictures(form.tpMSN)(0))
-                                      ClickOn(Pictures(form.tpMSN)(1))
+                                      ClickOn(ControlsOn(Of myPictureBox)(form.tpMSN)(0))
+                                      ClickOn(ControlsOn(Of myPictureBox)(form.tpMSN)(1))
                                       form.nudBullets.Value = 2
                                       form.nudSpaces.Value = 3
                                       form.chkBlockQuote.Checked = True
@@ -43,11 +39,11 @@ Public Class BulletsTests
                                                                       add.btnAdd.PerformClick()
                                                                   End Sub, Sub() form.btnCustomBullets.PerformClick())
                                       Assert.Equal(before + 1, form.tpCustom.Controls.Count)
-                                      Dim mine As myPictureBox = Pictures(form.tpCustom).Last()
+                                      Dim mine As myPictureBox = ControlsOn(Of myPictureBox)(form.tpCustom).Last()
                                       Assert.Equal("http://mine.example/dot.gif", mine.ImageLocation)
 
                                       ClickOn(mine)
-                                      ClickOn(Pictures(form.tpMSN)(4))
+                                      ClickOn(ControlsOn(Of myPictureBox)(form.tpMSN)(4))
                                       Assert.False(mine.Selected)
                                       Assert.Equal(Color.White, mine.BackColor)
                                       form.nudBullets.Value = 1

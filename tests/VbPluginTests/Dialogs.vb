@@ -29,6 +29,10 @@ Public Module Dialogs
         If failure IsNot Nothing Then Throw New Exception("Answering " & GetType(T).Name & " failed", failure)
     End Sub
 
+    Public Function ControlsOn(Of T)(ByVal page As Control) As List(Of T)
+        Return page.Controls.Cast(Of T)().ToList()
+    End Function
+
     Public Sub ClickOn(ByVal target As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {EventArgs.Empty})
     End Sub

@@ -10,18 +10,14 @@ Public Class SmileyTests
         File.Delete(dataFile)
     End Sub
 
-    Private Shared Function Pictures(ByVal page As TabPage) As List(Of PictureBox)
-        Return page.Controls.Cast(Of PictureBox)().ToList()
-    End Function
-
     <Fact>
     Public Sub MarkedSmileysAreInsertedOnceInOrder()
         Dim host As New PostEditorForm("<p>post</p>")
         Dim plugin As New Smiley
         Answer(Of InsertSmiley)(Sub(form)
-                                     ClickOn(Pictures(form.tpMSN)(0))
-                                     ClickOn(Pictures(form.tpMSN)(2))
-                                     ClickOn(Pictures(form.tpYahoo)(2))
+                                     ClickOn(ControlsOn(Of PictureBox)(form.tpMSN)(0))
+                                     ClickOn(ControlsOn(Of PictureBox)(form.tpMSN)(2))
+                                     ClickOn(ControlsOn(Of PictureBox)(form.tpYahoo)(2))
                                      form.btnInsert.PerformClick()
                                  End Sub, Sub() host.InsertContent(plugin))
         Assert.Equal("<p>post</p><image src='http://smileys.example/msn/smile.gif' alt='Smile'/>" &
@@ -30,7 +26,7 @@ Public Class SmileyTests
 
         Answer(Of InsertSmiley)(Sub(form) form.btnInsert.PerformClick(), Sub() host.InsertContent(plugin))
         Answer(Of InsertSmiley)(Sub(form)
-                                     ClickOn(Pictures(form.tpMSN)(1))
+                                     ClickOn(ControlsOn(Of PictureBox)(form.tpMSN)(1))
                                      form.btnCancel.PerformClick()
                                  End Sub, Sub() host.InsertContent(plugin))
         Assert.EndsWith("cool.gif' alt='Cool'/>", host.PostHtml)
@@ -49,7 +45,7 @@ Public Class SmileyTests
                                                                            add.btnAdd.PerformClick()
                                                                        End Sub, Sub() form.btnCustomSmileys.PerformClick())
                                      Assert.Equal(before + 1, form.tpCustom.Controls.Count)
-                                     ClickOn(Pictures(form.tpCustom).Last())
+                                     ClickOn(ControlsOn(Of PictureBox)(form.tpCustom).Last())
                                      form.btnInsert.PerformClick()
                                  End Sub, Sub() host.InsertContent(New Smiley))
         Assert.Equal("<image src='http://mine.example/me.png' alt='Me'/>", host.PostHtml)
@@ -61,9 +57,9 @@ Public Class SmileyTests
         Using form As New InsertSmiley
             form.Show()
             Assert.Equal(New StreamReader(GetType(InsertSmiley).Assembly.GetManifestResourceStream("SmileyForWLW.SmileyInfo.txt")).ReadToEnd(), File.ReadAllText(dataFile))
-            Assert.Equal({"Smile", "Wink", "Sad"}, Pictures(form.tpMSN).Select(Function(p) form.ttYahoo.GetToolTip(p)))
-            Assert.Equal({"Happy", "Laughing", "Cool"}, Pictures(form.tpYahoo).Select(Function(p) form.ttYahoo.GetToolTip(p)))
-            Assert.Equal({"Bee", "Yin Yang"}, Pictures(form.tpYahooHidden).Select(Function(p) form.ttYahoo.GetToolTip(p)))
+            Assert.Equal({"Smile", "Wink", "Sad"}, ControlsOn(Of PictureBox)(form.tpMSN).Select(Function(p) form.ttYahoo.GetToolTip(p)))
+            Assert.Equal({"Happy", "Laughing", "Cool"}, ControlsOn(Of PictureBox)(form.tpYahoo).Select(Function(p) form.ttYahoo.GetToolTip(p)))
+            Assert.Equal({"Bee", "Yin Yang"}, ControlsOn(Of PictureBox)(form.tpYahooHidden).Select(Function(p) form.ttYahoo.GetToolTip(p)))
             Assert.Empty(form.tpCustom.Controls)
         End Using
     End Sub
