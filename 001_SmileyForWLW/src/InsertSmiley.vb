@@ -69,7 +69,7 @@ Public Class InsertSmiley
         Dim x As String = "<image src='{0}' alt='{1}'/>"
         ' The alt text is the tooltip set while loading, so every tab must register its tooltips
         ' on ttYahoo.
-        x = String.Format(x, pic.ImageLocation, Me.ttYahoo.GetToolTip(pic))
+        x = String.Format(x, pic.ImageLocation, Net.WebUtility.HtmlEncode(Me.ttYahoo.GetToolTip(pic)))
         ' Clearing the mark here means a later Insert does not repeat this smiley.
         pic.BackColor = Color.White
         Return x
@@ -107,7 +107,12 @@ Public Class InsertSmiley
                 End If
             End While
 
+            Dim oldPictures As Control() = Me.tbcTab.SelectedTab.Controls.Cast(Of Control)().ToArray()
             Me.tbcTab.SelectedTab.Controls.Clear()
+            For Each oldPicture As Control In oldPictures
+                Me.ttYahoo.SetToolTip(oldPicture, Nothing)
+                oldPicture.Dispose()
+            Next
             LoadCustomImages()
 
         Catch ex As Exception
@@ -150,6 +155,9 @@ Public Class InsertSmiley
             myFile.Close()
             myFile.Dispose()
         Catch ex As Exception
+            If myFile IsNot Nothing Then
+                myFile.Close()
+            End If
             Dim fixBug As String = "It seems like there could be a problem with the resource file located at " & Application.StartupPath & ". By default, it should be called SmileyInfo.txt. " & _
             "If the file is present there, please try renaming the file and try again. If renaming doesn't work, delete SmileyInfo.txt and restart Windows Live Writer." & _
             "If there are still any issues, feel free to contact support@contact.example. Send the error message which follows after this message box. Simply press CTRL + C in the next messagebox that appears and send it in an email."

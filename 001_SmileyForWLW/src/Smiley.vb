@@ -17,7 +17,7 @@ Public Class Smiley
                 newContent = frmInsertSmiley.strHTML.ToString()
             End If
 
-            Return Windows.Forms.DialogResult.OK
+            Return frmInsertSmiley.DialogResult
 
         Catch ex As Exception
             ' The function then ends without Return, yielding DialogResult.None.

@@ -5,12 +5,12 @@ Public Class myPictureBox
     Private x As Boolean = False
 
     Protected Overrides Sub OnPaint(ByVal pe As System.Windows.Forms.PaintEventArgs)
-        ' Any BackColor other than exactly LightGray gets the dotted green border, and the border
-        ' follows the clip rectangle.
+        ' Any BackColor other than exactly LightGray gets the dotted green border, drawn around the
+        ' whole control.
         If Me.BackColor = Color.LightGray Then
-            ControlPaint.DrawBorder(pe.Graphics, pe.ClipRectangle, Color.Gray, ButtonBorderStyle.Solid)
+            ControlPaint.DrawBorder(pe.Graphics, Me.ClientRectangle, Color.Gray, ButtonBorderStyle.Solid)
         Else
-            ControlPaint.DrawBorder(pe.Graphics, pe.ClipRectangle, Color.Green, ButtonBorderStyle.Dotted)
+            ControlPaint.DrawBorder(pe.Graphics, Me.ClientRectangle, Color.Green, ButtonBorderStyle.Dotted)
         End If
         MyBase.OnPaint(pe)
     End Sub

@@ -111,7 +111,11 @@ Public Class InsertBullets
                 End If
             End While
 
+            Dim oldPictures As Control() = tbcTab.SelectedTab.Controls.Cast(Of Control)().ToArray()
             tbcTab.SelectedTab.Controls.Clear()
+            For Each oldPicture As Control In oldPictures
+                oldPicture.Dispose()
+            Next
 
             LoadCustomImages()
 
@@ -166,6 +170,9 @@ Public Class InsertBullets
             myFile.Dispose()
 
         Catch ex As Exception
+            If myFile IsNot Nothing Then
+                myFile.Close()
+            End If
             Dim strErrorMessage As String
             strErrorMessage = "It seems like there could be a problem with the resource file located at " + Application.UserAppDataPath + ". By default, it should be called BulletInfoNew.txt. If the file is present there, please try renaming the file and try again. If renaming doesn't work, delete BulletInfoNew.txt and restart Windows Live Writer." & _
                             "If there are still any issues, feel free to contact support@bulletsplugin.example. Send the error message which follows after this message box. Simply press CTRL + C in the next messagebox that appears and send it in an email."

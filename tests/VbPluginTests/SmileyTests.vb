@@ -30,6 +30,7 @@ Public Class SmileyTests
                                      form.btnCancel.PerformClick()
                                  End Sub, Sub() host.InsertContent(plugin))
         Assert.EndsWith("cool.gif' alt='Cool'/>", host.PostHtml)
+        Answer(Of InsertSmiley)(Sub(form) form.btnCancel.PerformClick(), Sub() Assert.Equal(DialogResult.Cancel, plugin.CreateContent(host, "")))
     End Sub
 
     <Fact>
