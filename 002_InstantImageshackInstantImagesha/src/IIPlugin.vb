@@ -23,6 +23,7 @@ Public Class IIPlugin
 
     Public Overrides Function CreateContent(ByVal dialogOwner As System.Windows.Forms.IWin32Window, ByRef newContent As String) As System.Windows.Forms.DialogResult
         Dim SForm As New SettingsForm
+        SEForm = SForm
         dialogOwner = SForm
         If SForm.ShowDialog() = DialogResult.OK Then
             newContent = SForm.ContentString
@@ -41,10 +42,10 @@ Public Class IIPlugin
         Dim responseStream As Stream
         Dim responseStreamReader As StreamReader
         Dim mystr As StringBuilder = New StringBuilder
-        ' A file must already be chosen in OpenFileImage, because OpenRead below reads from this
-        ' path.
-        filename = OpenFileImage.FileName
-        safeFilename = OpenFileImage.SafeFileName
+        ' A file must already be chosen in the form shown by CreateContent, because OpenRead below
+        ' reads from this path.
+        filename = SEForm.OpenFileImage.FileName
+        safeFilename = SEForm.OpenFileImage.SafeFileName
         myHttpWebRequest = WebRequest.Create("http://www.imageshack.us/upload_api.php")
         myHttpWebRequest.AllowAutoRedirect = True
         myHttpWebRequest.Accept = "*/*"
@@ -83,8 +84,8 @@ Public Class IIPlugin
 
         ' Only the text parts are UTF-8 encoded. The file bytes go in unchanged between them.
         Dim firstpartby() As Byte = enc.GetBytes(mystr.ToString)
-        Dim secondpartby() As Byte = enc.GetBytes(vbCrLf & "--7cf2a327f01ae" & vbCrLf)
-        Dim requeststream As Byte() = New Byte(firstpartby.Length + addhereby.Length + secondpartby.Length) {}
+        Dim secondpartby() As Byte = enc.GetBytes(vbCrLf & "--7cf2a327f01ae--" & vbCrLf)
+        Dim requeststream As Byte() = New Byte(firstpartby.Length + addhereby.Length + secondpartby.Length - 1) {}
         System.Buffer.BlockCopy(firstpartby, 0, requeststream, 0, firstpartby.Length)
         System.Buffer.BlockCopy(addhereby, 0, requeststream, firstpartby.Length, addhereby.Length)
         System.Buffer.BlockCopy(secondpartby, 0, requeststream, firstpartby.Length + addhereby.Length, secondpartby.Length)
@@ -100,22 +101,29 @@ Public Class IIPlugin
         Dim chunk As Integer = Math.Max(requeststream.Length / 100, 51200)
         Dim UploadSize As Integer = 0
         Dim Size As Integer
-        While x < requeststream.Length
-            ' The last write is trimmed to the bytes that remain, so it never runs past the end of
-            ' the buffer.
-            Size = Math.Min(chunk, requeststream.Length - x)
-            UploadSize += Size
-            newStream.Write(requeststream, x, Size)
-            x += chunk
-        End While
-        newStream.Close()
+        Try
+            While x < requeststream.Length
+                ' The last write is trimmed to the bytes that remain, so it never runs past the end
+                ' of the buffer.
+                Size = Math.Min(chunk, requeststream.Length - x)
+                UploadSize += Size
+                newStream.Write(requeststream, x, Size)
+                x += chunk
+            End While
+        Finally
+            newStream.Close()
+        End Try
         myHttpWebResponse = myHttpWebRequest.GetResponse
         responseStream = myHttpWebResponse.GetResponseStream()
         responseStreamReader = New StreamReader(responseStream)
         ' The raw response text is returned unparsed.
-        Dim Data As String = responseStreamReader.ReadToEnd
-        responseStream.Close()
-        responseStreamReader.Close()
+        Dim Data As String
+        Try
+            Data = responseStreamReader.ReadToEnd
+        Finally
+            responseStream.Close()
+            responseStreamReader.Close()
+        End Try
         Return Data
     End Function
 End Class

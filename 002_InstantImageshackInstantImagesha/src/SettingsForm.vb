@@ -19,7 +19,7 @@ Public Class SettingsForm
     ''' </summary>
     Private ContentStringValue As String
     'Open FileDialog properties
-    Dim OpenFileImage As New OpenFileDialog()
+    Friend OpenFileImage As New OpenFileDialog()
 
 
     '///////////////////////////////////////////////////////////
@@ -152,10 +152,10 @@ Public Class SettingsForm
         Dim HeadBuffer As Byte() = encoding.GetBytes(HeadContent)
 
         '-- Bytes after Image --'
-        Dim TailBuffer As Byte() = encoding.GetBytes(vbCrLf + "--7cf2a327f01ae" + vbCrLf)
+        Dim TailBuffer As Byte() = encoding.GetBytes(vbCrLf + "--7cf2a327f01ae--" + vbCrLf)
 
         '-- Create buffer which contains Header Buffer + Image buffer + Tailbuffer -- 
-        Dim Buffer As Byte() = New Byte(HeadBuffer.Length + FileBuffer.Length + TailBuffer.Length) {}
+        Dim Buffer As Byte() = New Byte(HeadBuffer.Length + FileBuffer.Length + TailBuffer.Length - 1) {}
         ' The order is header, then image bytes, then the closing boundary. Each copy starts where
         ' the previous one ended.
         Array.Copy(HeadBuffer, 0, Buffer, 0, HeadBuffer.Length)
@@ -177,21 +177,23 @@ Public Class SettingsForm
         Dim totalBytesRead As Integer = 0
 
         '-- Read data and write to output buffer --'
-        While bytesRead < Buffer.Length
-            'get minimum of chunksize and number of available bytes to read 
-            Dim numBytesToRead As Integer = Math.Min(chunk_size, Buffer.Length - bytesRead)
-            'update number of bytes read
-            totalBytesRead += numBytesToRead
-            output_stream.Write(Buffer, bytesRead, numBytesToRead)
-            ' This steps by the full chunk size; the last write is cut short by Math.Min above, so
-            ' the loop ends once the whole buffer is sent.
-            bytesRead += chunk_size
+        Try
+            While bytesRead < Buffer.Length
+                'get minimum of chunksize and number of available bytes to read 
+                Dim numBytesToRead As Integer = Math.Min(chunk_size, Buffer.Length - bytesRead)
+                'update number of bytes read
+                totalBytesRead += numBytesToRead
+                output_stream.Write(Buffer, bytesRead, numBytesToRead)
+                ' This steps by the full chunk size; the last write is cut short by Math.Min above, so
+                ' the loop ends once the whole buffer is sent.
+                bytesRead += chunk_size
 
-        End While
-
-        ' The bytes written must add up to ContentLength, or the request fails when the stream is
-        ' closed.
-        output_stream.Close()
+            End While
+        Finally
+            ' The bytes written must add up to ContentLength, or the request fails when the stream is
+            ' closed.
+            output_stream.Close()
+        End Try
 
         '-- Report progress and change statusstrip text --'
         BackgroundWorker1.ReportProgress(20)
@@ -205,11 +207,14 @@ Public Class SettingsForm
         '-- Create response string --'
         Dim response_stream As Stream = response.GetResponseStream
         Dim sr As New StreamReader(response_stream)
-        Dim result As String = sr.ReadToEnd
-
-        '-- Close the response --'
-        response_stream.Close()
-        sr.Close()
+        Dim result As String
+        Try
+            result = sr.ReadToEnd
+        Finally
+            '-- Close the response --'
+            response_stream.Close()
+            sr.Close()
+        End Try
 
         '-- Report progress and change statusstrip text --'
         BackgroundWorker1.ReportProgress(90)
@@ -347,6 +352,7 @@ Public Class SettingsForm
             'fill width and height valuers
             ImageWidth = img_image.Width
             ImageHeight = img_image.Height
+            img_image.Dispose()
 
             'Set combobox
             CBResolutions.Text = "Default"

@@ -83,6 +83,7 @@ namespace UploadService
             }
 
             string boundary = headers["Content-Type"].Substring(headers["Content-Type"].IndexOf("boundary=") + 9).Trim('"');
+            if (IndexOf(body, Encoding.ASCII.GetBytes("--" + boundary + "--"), 0) < 0) throw new InvalidDataException("no closing delimiter");
             var fields = new Dictionary<string, string>();
             byte[] upload = null;
             string uploadName = null;

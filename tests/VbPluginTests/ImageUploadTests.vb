@@ -43,12 +43,13 @@ Public Class ImageUploadTests
             ' Mono reads http_proxy when the default proxy is first made; make it again from the variable.
             Net.WebRequest.DefaultWebProxy = Net.WebRequest.GetSystemWebProxy()
             Dim host As New PostEditorForm("")
+            Dim plugin As New IIPlugin
             Dim file As String = Picture(800, 600, "upload.jpg")
             Answer(Of SettingsForm)(Sub(form)
                                          Assert.Equal(800D, form.NUD_Width.Value)
                                          form.CBResolutions.Text = "320 X 320"
                                          form.BtnOK.PerformClick()
-                                     End Sub, Sub() Answer(Of Form)(Sub(dialog) PickFile(dialog, file), Sub() host.InsertContent(New IIPlugin)))
+                                     End Sub, Sub() Answer(Of Form)(Sub(dialog) PickFile(dialog, file), Sub() host.InsertContent(plugin)))
 
             Dim received As String = service.StandardOutput.ReadLine()
             Assert.StartsWith("Received upload.jpg (" & New FileInfo(file).Length & " bytes), optimage=1, optsize=320X320: kept as ", received)
@@ -57,6 +58,10 @@ Public Class ImageUploadTests
                 Assert.Equal(New Size(320, 240), scaled.Size)
             End Using
             Assert.Equal("<img src=""http://127.0.0.1:" & Port & "/files/" & Path.GetFileName(kept) & """ />", host.PostHtml)
+
+            ' The plug-in's own request sends the picture and size chosen in the form it showed.
+            Assert.Contains("<image_link>", plugin.ImageShackRequest())
+            Assert.StartsWith("Received upload.jpg (" & New FileInfo(file).Length & " bytes), optimage=1, optsize=320X320: kept as ", service.StandardOutput.ReadLine())
         Finally
             service.Kill()
         End Try
