@@ -17,8 +17,8 @@ namespace InsertFilePlugin
 	public class InsertFilePlugin : SmartContentSource
 	{
         /// <summary>
-        /// Holds the dialog from the latest CreateContent call so GeneratePublishHtml can read its
-        /// fields later; nothing is stored in the smart content itself.
+        /// Holds the dialog of the latest CreateContent call; its fields are stored in the smart
+        /// content itself, which GeneratePublishHtml reads.
         /// </summary>
         private InsertFileForm fileForm;
 
@@ -27,19 +27,24 @@ namespace InsertFilePlugin
         /// </summary>
         public override DialogResult CreateContent(IWin32Window dialogOwner, ISmartContent newContent)
         {
-            // A new form each time replaces the previous one, so publishing always uses the values
-            // from the most recent dialog.
-            fileForm = new InsertFileForm();
-            // The form is shown without dialogOwner, so it is not parented to the editor window.
-            if (fileForm.ShowDialog() == DialogResult.OK)
+            // A new form each time; its values go into this content, so each attachment keeps its own.
+            using (fileForm = new InsertFileForm())
             {
-                return DialogResult.OK;
-            }
-            else
-            {
-                // Any result other than OK, such as closing the dialog, is reported to the editor
-                // as Cancel.
-                return DialogResult.Cancel;
+                // The form is shown without dialogOwner, so it is not parented to the editor window.
+                if (fileForm.ShowDialog() == DialogResult.OK)
+                {
+                    newContent.Properties.SetString("path", fileForm.textFile.Text);
+                    newContent.Properties.SetString("caption", fileForm.textLinkCaption.Text);
+                    newContent.Properties.SetString("prefix", fileForm.textLinkPrefix.Text);
+                    newContent.Properties.SetBoolean("newWindow", fileForm.checkNewWindow.Checked);
+                    return DialogResult.OK;
+                }
+                else
+                {
+                    // Any result other than OK, such as closing the dialog, is reported to the editor
+                    // as Cancel.
+                    return DialogResult.Cancel;
+                }
             }
         }
 
@@ -63,22 +68,22 @@ namespace InsertFilePlugin
             string publishHtml = string.Empty;
 
             // Get the file path
-            string path = fileForm.textFile.Text;
+            string path = content.Properties.GetString("path", string.Empty);
 
             // Get the filename
             string filename = Path.GetFileName(path);
 
             // Get the link caption
-            string caption = fileForm.textLinkCaption.Text;
+            string caption = content.Properties.GetString("caption", string.Empty);
 
             // Get the link prefix
-            string prefix = fileForm.textLinkPrefix.Text;
+            string prefix = content.Properties.GetString("prefix", string.Empty);
 
             // Get the window setting
             string target;
             // A checked box makes the link open in a new window; otherwise it opens in the same
             // one.
-            if (fileForm.checkNewWindow.Checked)
+            if (content.Properties.GetBoolean("newWindow", false))
             {
                 target = "_blank";
             }

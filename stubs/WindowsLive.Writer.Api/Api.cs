@@ -52,6 +52,7 @@ namespace WindowsLive.Writer.Api
     public interface ISmartContent
     {
         ISupportingFiles Files { get; }
+        IProperties Properties { get; }
     }
 
     public interface IPublishingContext

@@ -191,11 +191,17 @@ namespace WriterHost
     {
     }
 
-    /// <summary>Copies the files that a smart content adds into a folder of the host's.</summary>
+    /// <summary>Keeps a smart content's properties, and copies the files it adds into a folder of the host's.</summary>
     public class SmartContent : ISmartContent, ISupportingFiles
     {
         private readonly string folder = Path.Combine(Path.Combine(Path.GetTempPath(), "WriterHost"), Guid.NewGuid().ToString("N"));
         private readonly List<string> filenames = new List<string>();
+        private readonly HostProperties properties = new HostProperties();
+
+        public IProperties Properties
+        {
+            get { return properties; }
+        }
 
         public ISupportingFiles Files
         {

@@ -1,4 +1,5 @@
 using System.IO;
+using System.Linq;
 using System.Windows.Forms;
 using InsertFilePlugin;
 using WriterHost;
@@ -31,6 +32,31 @@ namespace CSharpPluginTests
             string copy = new System.Uri(match.Groups[1].Value).LocalPath;
             Assert.NotEqual(file, copy);
             Assert.Equal("attached", File.ReadAllText(copy));
+        }
+
+        [Fact]
+        public void EachAttachmentPublishesItsOwnValuesAfterARestart()
+        {
+            var plugin = new InsertFilePlugin.InsertFilePlugin();
+            var contents = new[] { "first", "second" }.Select(name =>
+            {
+                string file = Path.Combine(Path.GetTempPath(), name + ".txt");
+                File.WriteAllText(file, name);
+                var content = new SmartContent();
+                Dialogs.Answer<InsertFileForm>(form =>
+                {
+                    form.textFile.Text = file;
+                    form.textLinkCaption.Text = name;
+                    form.buttonOK.PerformClick();
+                }, () => plugin.CreateContent(null, content));
+                return content;
+            }).ToList();
+
+            // A new plug-in, as after the editor restarts, publishes each attachment from its own content.
+            var restarted = new InsertFilePlugin.InsertFilePlugin();
+            string[] html = contents.Select(c => restarted.GeneratePublishHtml(c, new PublishingContext())).ToArray();
+            Assert.Matches("/first.txt\" target=\"_(self|blank)\">first</a>", html[0]);
+            Assert.Matches("/second.txt\" target=\"_(self|blank)\">second</a>", html[1]);
         }
     }
 }
