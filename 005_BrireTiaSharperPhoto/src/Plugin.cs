@@ -133,6 +133,8 @@ namespace BrireTia.SharperPhoto
                                     outputDir,
                                     outputFileName);
                             }
+
+                            img.Dispose();
                         }
                     }
                     else

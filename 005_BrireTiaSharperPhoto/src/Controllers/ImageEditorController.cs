@@ -97,7 +97,17 @@ namespace BrireTia.SharperPhoto.Controllers
             this.view.EditorStatusText = StatusText(item);
             if (this.view.DisplayMode == PictureDisplayMode.SourcePicture)
             {
-                this.view.DisplaySourceImage(File.Exists(item.SourceFilePath) ? ImageExtractor.ReadBitMap(item.SourceFilePath) : null);
+                Bitmap source = null;
+                try
+                {
+                    source = File.Exists(item.SourceFilePath) ? ImageExtractor.ReadBitMap(item.SourceFilePath) : null;
+                }
+                catch (ArgumentException)
+                {
+                    // A linked file that is not a picture shows no original, like a missing one.
+                }
+
+                this.view.DisplaySourceImage(source);
             }
             else
             {

@@ -659,7 +659,13 @@ namespace BrireTia.SharperPhoto.UI {
                 }
             }
                         
+            var containers = new Control[this.panelImageList.Controls.Count];
+            this.panelImageList.Controls.CopyTo(containers, 0);
             this.panelImageList.Controls.Clear();
+            foreach (Control container in containers) {
+                container.ContextMenuStrip?.Dispose();
+                container.Dispose();
+            }
         }
 
         private void container_EditImage(object sender, EventArgs e) {
@@ -697,10 +703,10 @@ namespace BrireTia.SharperPhoto.UI {
         public void SetCustomEditors(IEnumerable<Editor> customEditors) {
             this.customEditors = customEditors;
 
-            // The editor menus are rebuilt on a thread-pool thread, so their contents can still be
-            // the old ones for a short time after this call returns. Thumbnails added by a later
-            // Initialize get an empty "Edit Using" submenu until this method is called again.
-            ThreadPool.QueueUserWorkItem(new WaitCallback(this.UpdateCustomEditors));
+            // The editor menus are rebuilt on the calling thread, which owns the form's controls.
+            // Thumbnails added by a later Initialize get an empty "Edit Using" submenu until this
+            // method is called again.
+            this.UpdateCustomEditors(null);
         }
 
         /// <summary>

@@ -34,6 +34,9 @@ namespace BrireTia.SharperPhoto.Utils
             uint cbSizeFileInfo,
             uint uFlags);
 
+        [DllImport("user32.dll")]
+        static extern bool DestroyIcon(IntPtr hIcon);
+
         public IconExtractor()
         {
         }
@@ -55,7 +58,9 @@ namespace BrireTia.SharperPhoto.Utils
                 else
                     SHGetFileInfo(File, 0, ref shinfo, (uint)Marshal.SizeOf(shinfo), SHGFI_ICON | SHGFI_SMALLICON);
 
-                ico = Icon.FromHandle(shinfo.hIcon);
+                // The copy owns its own handle, so the shell's handle is destroyed here.
+                ico = (Icon)Icon.FromHandle(shinfo.hIcon).Clone();
+                DestroyIcon(shinfo.hIcon);
             }
             catch { }
             return ico;

@@ -78,15 +78,24 @@ namespace BrireTia.SharperPhoto.Utils
             //Extract the file path from the tag
             string filePath = ExtractFilePathFromHtmlTag(imageTag, "src");
 
-            // Only existing local files give an item. A remote URL or a missing src returns null
-            // and is skipped.
+            // Only existing local pictures give an item. A remote URL, a missing src or a file that
+            // is not a picture returns null and is skipped.
             if (!string.IsNullOrEmpty(filePath) && File.Exists(filePath))
             {
                 FileInfo fi = new FileInfo(filePath);
 
                 string ext = fi.Extension.Trim(new char[] { '.' }).Trim().ToLower();
 
-                Bitmap bmp = ReadBitMap(filePath);
+                Bitmap bmp;
+                try
+                {
+                    bmp = ReadBitMap(filePath);
+                }
+                catch (ArgumentException)
+                {
+                    // A file that is not a picture GDI+ can read is skipped like a missing one.
+                    return null;
+                }
 
                 //Create an ImageItem for the image that was successfully extracted
                 imageItem = new ImageItem(filePath, fi.Name, fi.Length);

@@ -11,7 +11,7 @@ namespace BrireTia.SharperPhoto.Utils
             // gives "1.5 KB".
             if (fileSizeInKB < 1024)
             {
-                fileSize = string.Format("{0} KB", fileSizeInKB.ToString("###,###,###.0"));
+                fileSize = string.Format("{0} KB", fileSizeInKB.ToString("###,###,##0.0"));
             }
             else
             {
