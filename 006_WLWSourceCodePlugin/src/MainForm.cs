@@ -329,9 +329,14 @@ namespace WLWSourceCodePlugin
 		{
 			Properties.Settings.Default.SelectedLanguage = this.LanguageCombo.SelectedIndex;
 			Properties.Settings.Default.SelectedFontSize = this.FontSizeCombo.SelectedIndex;
-			Properties.Settings.Default.WindowState = this.WindowState;
+			// A minimised window keeps the state and size saved before, so the dialog never opens
+			// minimised.
+			if (this.WindowState != FormWindowState.Minimized)
+			{
+				Properties.Settings.Default.WindowState = this.WindowState;
 			
-			Properties.Settings.Default.WindowSize = this.Size;
+				Properties.Settings.Default.WindowSize = this.Size;
+			}
 
 			Properties.Settings.Default.CodeBackgroundColor = this.BackgroundColorTextBox.BackColor;
 			Properties.Settings.Default.CodeBorderColor = this.BorderColorTextBox.BackColor;

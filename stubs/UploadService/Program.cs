@@ -1,9 +1,10 @@
 // A small working stand-in for the image upload service that part 002 posts to, which can't be had
 // here. It listens on a loopback port and takes requests in proxy form (the full URL in the request
-// line), so the plug-in reaches it through the http_proxy variable. A multipart POST with the fields
-// key, optimage, optsize and fileupload is kept in a folder (scaled to fit inside optsize's
-// WIDTHXHEIGHT when optimage is 1) and answered with XML whose image_link holds the kept file's URL;
-// a GET of that URL serves the file back. Usage: UploadService.exe [port] (default 8089).
+// line), so the plug-in reaches it through the http_proxy variable. A multipart POST, ended by its
+// closing delimiter, with the fields key, optimage, optsize and fileupload is kept in a folder
+// (scaled to fit inside optsize's WIDTHXHEIGHT when optimage is 1) and answered with XML whose
+// image_link holds the kept file's URL; a GET of that URL serves the file back.
+// Usage: UploadService.exe [port] (default 8089).
 using System;
 using System.Collections.Generic;
 using System.Drawing;
