@@ -97,17 +97,7 @@ namespace BrireTia.SharperPhoto.Controllers
             this.view.EditorStatusText = StatusText(item);
             if (this.view.DisplayMode == PictureDisplayMode.SourcePicture)
             {
-                Bitmap source = null;
-                try
-                {
-                    source = File.Exists(item.SourceFilePath) ? ImageExtractor.ReadBitMap(item.SourceFilePath) : null;
-                }
-                catch (ArgumentException)
-                {
-                    // A linked file that is not a picture shows no original, like a missing one.
-                }
-
-                this.view.DisplaySourceImage(source);
+                this.view.DisplaySourceImage(File.Exists(item.SourceFilePath) ? ImageExtractor.ReadBitMap(item.SourceFilePath) : null);
             }
             else
             {

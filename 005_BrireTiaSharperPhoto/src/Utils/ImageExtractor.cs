@@ -86,14 +86,9 @@ namespace BrireTia.SharperPhoto.Utils
 
                 string ext = fi.Extension.Trim(new char[] { '.' }).Trim().ToLower();
 
-                Bitmap bmp;
-                try
+                Bitmap bmp = ReadBitMap(filePath);
+                if (bmp == null)
                 {
-                    bmp = ReadBitMap(filePath);
-                }
-                catch (ArgumentException)
-                {
-                    // A file that is not a picture GDI+ can read is skipped like a missing one.
                     return null;
                 }
 
@@ -110,10 +105,19 @@ namespace BrireTia.SharperPhoto.Utils
         public static Bitmap ReadBitMap(string path)
         {
             // The bytes are copied into memory so the file is not held open. The stream is not
-            // disposed because the Bitmap reads from it.
+            // disposed because the Bitmap reads from it. A file that GDI+ can't read as a picture
+            // gives null.
             byte[] bitMapByte = File.ReadAllBytes(path);
             MemoryStream ms = new MemoryStream(bitMapByte, false);
-            Bitmap result = new Bitmap(ms);
+            Bitmap result;
+            try
+            {
+                result = new Bitmap(ms);
+            }
+            catch (ArgumentException)
+            {
+                return null;
+            }
             return result;
         }
 
