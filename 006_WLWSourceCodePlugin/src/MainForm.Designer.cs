@@ -518,7 +518,7 @@ namespace WLWSourceCodePlugin
 			this.EnableSelectionCheckBox.TabIndex = 1;
 			this.EnableSelectionCheckBox.Text = "EnableSelection";
 			this.EnableSelectionCheckBox.UseVisualStyleBackColor = true;
-			this.EnableSelectionCheckBox.CheckedChanged += new System.EventHandler(this.checkBox1_CheckedChanged);
+			this.EnableSelectionCheckBox.CheckedChanged += new System.EventHandler(this.EnableSelectionCheckBox_CheckedChanged);
 			// 
 			// AltLinesCheckBox
 			// 

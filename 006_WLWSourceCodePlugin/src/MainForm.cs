@@ -467,7 +467,7 @@ namespace WLWSourceCodePlugin
 			}
 		}
 
-		private void checkBox1_CheckedChanged(object sender, EventArgs e)
+		private void EnableSelectionCheckBox_CheckedChanged(object sender, EventArgs e)
 		{
 			UpdateGUI();
 			Preview();
