@@ -45,9 +45,9 @@ namespace BrireTia.SharperPhoto
         /// </summary>
         public override DialogResult CreateContent(IWin32Window dialogOwner, ref string content)
         {
-            using (var SharperPhoto = new ImageEditorForm())
+            using (var editorForm = new ImageEditorForm())
             {
-                var ctrl = new ImageEditorController(SharperPhoto, this.settings);
+                var ctrl = new ImageEditorController(editorForm, this.settings);
                 ctrl.Show(dialogOwner, true);
 
                 ctrl = null;
@@ -192,9 +192,9 @@ namespace BrireTia.SharperPhoto
         {
             var result = true;
 
-            using (var SharperPhoto = new ImageEditorForm())
+            using (var editorForm = new ImageEditorForm())
             {
-                var ctrl = new ImageEditorController(SharperPhoto, this.settings);
+                var ctrl = new ImageEditorController(editorForm, this.settings);
 
                 var count = ctrl.Show(dialogOwner, false);
 

@@ -6,7 +6,6 @@ namespace BrireTia.SharperPhoto.UI {
     using System.Collections.Generic;
     using BrireTia.SharperPhoto.Models;
     using BrireTia.SharperPhoto.Utils;
-    using System.Threading;
 
     public class ImageEditorForm : Form, IImageEditor {
         private System.ComponentModel.IContainer components;

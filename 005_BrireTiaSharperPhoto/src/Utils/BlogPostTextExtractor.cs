@@ -26,16 +26,16 @@ namespace BrireTia.SharperPhoto.Utils
             try
             {
 
-                object _mainCompt = GetMainEditorControl();
-                if (_mainCompt != null)
+                object _mainControl = GetMainEditorControl();
+                if (_mainControl != null)
                 {
                     // Depends on a private field name inside the host; if the host renames it the
                     // lookup returns null and the result is empty.
-                    System.Reflection.FieldInfo _fiHtmlEditor = _mainCompt.GetType().GetField("_htmlEditor", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+                    System.Reflection.FieldInfo _fiHtmlEditor = _mainControl.GetType().GetField("_htmlEditor", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
                     if (_fiHtmlEditor != null)
                     {
 
-                        object _htmlEditor = _fiHtmlEditor.GetValue(_mainCompt);
+                        object _htmlEditor = _fiHtmlEditor.GetValue(_mainControl);
                         if (_htmlEditor != null)
                         {
                             PropertyInfo _pinfEditBody = _htmlEditor.GetType().GetProperty("Body");

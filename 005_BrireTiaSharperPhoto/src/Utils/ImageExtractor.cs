@@ -139,12 +139,12 @@ namespace BrireTia.SharperPhoto.Utils
                 if ((pos = filePath.IndexOf('"')) > -1 && (pos + 1) < filePath.Length)
                     filePath = filePath.Substring(pos + 1);
 
-                string file8qm = "file:///";
+                string fileUriPrefix = "file:///";
 
                 // The prefix check is case-sensitive, and escapes such as %20 are left undecoded.
-                if (filePath.StartsWith(file8qm) && filePath.Length > file8qm.Length)
+                if (filePath.StartsWith(fileUriPrefix) && filePath.Length > fileUriPrefix.Length)
                 {
-                    filePath = filePath.Substring(file8qm.Length);
+                    filePath = filePath.Substring(fileUriPrefix.Length);
                 }
             }
 
