@@ -66,13 +66,13 @@ Public Class InsertSmiley
     End Sub
 
     Private Function ConstructHTML(ByRef pic As PictureBox) As String
-        Dim x As String = "<image src='{0}' alt='{1}'/>"
+        Dim strImageTag As String = "<image src='{0}' alt='{1}'/>"
         ' The alt text is the tooltip set while loading, so every tab must register its tooltips
         ' on ttYahoo.
-        x = String.Format(x, pic.ImageLocation, Net.WebUtility.HtmlEncode(Me.ttYahoo.GetToolTip(pic)))
+        strImageTag = String.Format(strImageTag, pic.ImageLocation, Net.WebUtility.HtmlEncode(Me.ttYahoo.GetToolTip(pic)))
         ' Clearing the mark here means a later Insert does not repeat this smiley.
         pic.BackColor = Color.White
-        Return x
+        Return strImageTag
     End Function
 
     Private Sub btnAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAbout.Click

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports System.Drawing
 Public Class myPictureBox
     Inherits PictureBox
-    Private x As Boolean = False
+    Private selectedValue As Boolean = False
 
     Protected Overrides Sub OnPaint(ByVal pe As System.Windows.Forms.PaintEventArgs)
         ' Any BackColor other than exactly LightGray gets the dotted green border, drawn around the

@@ -90,7 +90,7 @@ Public Class InsertBullets
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
-    Private Sub btnCustomSmileys_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCustomBullets.Click
+    Private Sub btnCustomBullets_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCustomBullets.Click
         Try
             ' Clear below acts on SelectedTab, so this must select tpCustom (index 1) first.
             tbcTab.SelectedIndex = 1
@@ -183,9 +183,9 @@ Public Class InsertBullets
 
     Private Sub LoadBullets()
         Dim i As Integer = 0
-        Dim m As Integer
-        Dim k As Integer = 10
-        m = 0
+        Dim intLeft As Integer
+        Dim intTop As Integer = 10
+        intLeft = 0
 
         ' This reads BULLET lines until the first other line. That line is consumed and dropped,
         ' so the file must hold BULLET lines, one separator line, then CUSTOM lines.
@@ -211,16 +211,16 @@ Public Class InsertBullets
             pic.Height = 30
             pic.Padding = New Padding(15, 8, 5, 5)
 
-            ' Six per row. Columns are at x = 10 + 60*m (10 to 310). Rows are 32 apart, so i = 6
-            ' starts row two at k = 42.
-            If m = 6 Then
-                m = 0
-                k = 10 + (32 * (i \ 6))
+            ' Six per row. Columns are at x = 10 + 60*intLeft (10 to 310). Rows are 32 apart, so
+            ' i = 6 starts row two at intTop = 42.
+            If intLeft = 6 Then
+                intLeft = 0
+                intTop = 10 + (32 * (i \ 6))
             End If
 
-            pic.Left = 10 + (m * 60)
-            m = m + 1
-            pic.Top = k
+            pic.Left = 10 + (intLeft * 60)
+            intLeft = intLeft + 1
+            pic.Top = intTop
             tpMSN.Controls.Add(pic)
             i = i + 1
         End While
@@ -228,10 +228,10 @@ Public Class InsertBullets
 
     Private Sub LoadCustomImages()
         Dim i As Integer = 0
-        Dim m As Integer
-        Dim k As Integer = 10
+        Dim intLeft As Integer
+        Dim intTop As Integer = 10
 
-        m = 0
+        intLeft = 0
 
         While myFile.Peek() <> -1
             strURL = myFile.ReadLine()
@@ -255,16 +255,16 @@ Public Class InsertBullets
             pic.Height = 50
             pic.Padding = New Padding(10)
 
-            If m = 6 Then
-                m = 0
+            If intLeft = 6 Then
+                intLeft = 0
                 ' Rows are 60 apart here, and columns are 55 apart. For example, i = 12 gives top
                 ' = 4 + 130 = 134.
-                k = 10 + (60 * (i \ 6))
+                intTop = 10 + (60 * (i \ 6))
             End If
 
-            pic.Left = 10 + (m * 55)
-            m = m + 1
-            pic.Top = 4 + k
+            pic.Left = 10 + (intLeft * 55)
+            intLeft = intLeft + 1
+            pic.Top = 4 + intTop
             tpCustom.Controls.Add(pic)
             i = i + 1
         End While

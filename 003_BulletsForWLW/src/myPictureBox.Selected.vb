@@ -4,10 +4,10 @@ Partial Class myPictureBox
     ''' </summary>
     Public Property Selected() As Boolean
         Get
-            Return x
+            Return selectedValue
         End Get
         Set(ByVal value As Boolean)
-            x = value
+            selectedValue = value
         End Set
     End Property
 End Class
