@@ -79,36 +79,36 @@ Public Class IIPlugin
         mystr.Append(vbCrLf)
         Dim binaryReader As BinaryReader
         binaryReader = New BinaryReader(File.OpenRead(filename))
-        Dim addhereby() As Byte = binaryReader.ReadBytes(binaryReader.BaseStream.Length)
+        Dim fileBytes() As Byte = binaryReader.ReadBytes(binaryReader.BaseStream.Length)
         binaryReader.Close()
 
         ' Only the text parts are UTF-8 encoded. The file bytes go in unchanged between them.
-        Dim firstpartby() As Byte = enc.GetBytes(mystr.ToString)
-        Dim secondpartby() As Byte = enc.GetBytes(vbCrLf & "--7cf2a327f01ae--" & vbCrLf)
-        Dim requeststream As Byte() = New Byte(firstpartby.Length + addhereby.Length + secondpartby.Length - 1) {}
-        System.Buffer.BlockCopy(firstpartby, 0, requeststream, 0, firstpartby.Length)
-        System.Buffer.BlockCopy(addhereby, 0, requeststream, firstpartby.Length, addhereby.Length)
-        System.Buffer.BlockCopy(secondpartby, 0, requeststream, firstpartby.Length + addhereby.Length, secondpartby.Length)
+        Dim headBytes() As Byte = enc.GetBytes(mystr.ToString)
+        Dim tailBytes() As Byte = enc.GetBytes(vbCrLf & "--7cf2a327f01ae--" & vbCrLf)
+        Dim requestBytes As Byte() = New Byte(headBytes.Length + fileBytes.Length + tailBytes.Length - 1) {}
+        System.Buffer.BlockCopy(headBytes, 0, requestBytes, 0, headBytes.Length)
+        System.Buffer.BlockCopy(fileBytes, 0, requestBytes, headBytes.Length, fileBytes.Length)
+        System.Buffer.BlockCopy(tailBytes, 0, requestBytes, headBytes.Length + fileBytes.Length, tailBytes.Length)
         ' ContentLength has to be set before GetRequestStream is called, and it must equal the
         ' bytes written.
-        myHttpWebRequest.ContentLength = requeststream.Length
+        myHttpWebRequest.ContentLength = requestBytes.Length
 
         Dim newStream As Stream = myHttpWebRequest.GetRequestStream()
-        Dim x As Integer
+        Dim offset As Integer
         ' Writes use at least 51,200 bytes, or one hundredth of the body if that is larger. For
         ' example, a 10,485,760-byte body is written in 104,857-byte chunks, and a 1 MB body in
         ' 51,200-byte chunks.
-        Dim chunk As Integer = Math.Max(requeststream.Length / 100, 51200)
+        Dim chunk As Integer = Math.Max(requestBytes.Length / 100, 51200)
         Dim UploadSize As Integer = 0
         Dim Size As Integer
         Try
-            While x < requeststream.Length
+            While offset < requestBytes.Length
                 ' The last write is trimmed to the bytes that remain, so it never runs past the end
                 ' of the buffer.
-                Size = Math.Min(chunk, requeststream.Length - x)
+                Size = Math.Min(chunk, requestBytes.Length - offset)
                 UploadSize += Size
-                newStream.Write(requeststream, x, Size)
-                x += chunk
+                newStream.Write(requestBytes, offset, Size)
+                offset += chunk
             End While
         Finally
             newStream.Close()

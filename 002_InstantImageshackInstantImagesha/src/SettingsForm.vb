@@ -173,20 +173,20 @@ Public Class SettingsForm
         ' byte body, 1% is 10,000, so 51200 is used and the body goes out in 20 writes.
         Dim chunk_size As Integer = CInt(Math.Max(Buffer.Length / 100, 51200))
         Dim offset As Integer = 0
-        Dim bytesRead As Integer
-        Dim totalBytesRead As Integer = 0
+        Dim bytesWritten As Integer
+        Dim totalBytesWritten As Integer = 0
 
         '-- Read data and write to output buffer --'
         Try
-            While bytesRead < Buffer.Length
-                'get minimum of chunksize and number of available bytes to read 
-                Dim numBytesToRead As Integer = Math.Min(chunk_size, Buffer.Length - bytesRead)
-                'update number of bytes read
-                totalBytesRead += numBytesToRead
-                output_stream.Write(Buffer, bytesRead, numBytesToRead)
+            While bytesWritten < Buffer.Length
+                'get minimum of chunksize and number of bytes left to write
+                Dim numBytesToWrite As Integer = Math.Min(chunk_size, Buffer.Length - bytesWritten)
+                'update number of bytes written
+                totalBytesWritten += numBytesToWrite
+                output_stream.Write(Buffer, bytesWritten, numBytesToWrite)
                 ' This steps by the full chunk size; the last write is cut short by Math.Min above, so
                 ' the loop ends once the whole buffer is sent.
-                bytesRead += chunk_size
+                bytesWritten += chunk_size
 
             End While
         Finally
